@@ -17,6 +17,18 @@ namespace EltaBex
         /// The DispIds 7 to 11 must match both IWcViewer and the component's own dispatch table, or
         /// calls reach the wrong member.
         /// </summary>
+        [DispId(1)]
+        public virtual extern int AppName { get; set; }
+        [DispId(2)]
+        public virtual extern string UserName { get; set; }
+        [DispId(3)]
+        public virtual extern int Age { get; set; }
+        [DispId(4)]
+        public virtual extern string TargetName { get; set; }
+        [DispId(5)]
+        public virtual extern string RoomName { get; set; }
+        [DispId(6)]
+        public virtual extern string Token { set; }
         [MethodImpl(MethodImplOptions.InternalCall), DispId(7)]
         public virtual extern void IsReceiving();
         [MethodImpl(MethodImplOptions.InternalCall), DispId(8)]
@@ -31,6 +43,33 @@ namespace EltaBex
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall), DispId(11)]
         public virtual extern void Pause([In] int bPause);
+        [DispId(12)]
+        public virtual extern string CountryCode { get; set; }
+        [DispId(13)]
+        public virtual extern int Width { get; }
+        [DispId(14)]
+        public virtual extern int Height { get; }
+        [DispId(15)]
+        public virtual extern int Zoom { get; set; }
+        [DispId(16)]
+        public virtual extern int ISP { get; set; }
+        [DispId(17)]
+        public virtual extern string Server { set; }
+        [DispId(18)]
+        public virtual extern float FrameRate { get; }
+        [DispId(19)]
+        public virtual extern float Bandwidth { get; }
+        [DispId(20)]
+        public virtual extern int Peer2Peer { get; }
+        [DispId(21)]
+        public virtual extern string Cobrand { set; }
+        public virtual extern event _IWcViewerEvents_OnConnectionStatusChangedEventHandler OnConnectionStatusChanged;
+        public virtual extern event _IWcViewerEvents_OnFinishedReceivingEventHandler OnFinishedReceiving;
+        public virtual extern event _IWcViewerEvents_OnReceivedImageEventHandler OnReceivedImage;
+        public virtual extern event _IWcViewerEvents_OnResizeEventHandler OnResize;
+        public virtual extern event _IWcViewerEvents_OnRButtonDownEventHandler OnRButtonDown;
+        public virtual extern event _IWcViewerEvents_OnSuperModeChangedEventHandler OnSuperModeChanged;
+        public virtual extern event _IWcViewerEvents_OnHideSuperEventHandler OnHideSuper;
     }
 
     /// <summary>
@@ -87,6 +126,18 @@ namespace EltaBex
     [Guid("9D39223D-AE8E-11D4-8FD3-00D0B7730277"), ComImport, TypeLibType((short) 0x1040)]
     public interface IWcViewer
     {
+        [DispId(1)]
+        int AppName { get; set; }
+        [DispId(2)]
+        string UserName { get; set; }
+        [DispId(3)]
+        int Age { get; set; }
+        [DispId(4)]
+        string TargetName { get; set; }
+        [DispId(5)]
+        string RoomName { get; set; }
+        [DispId(6)]
+        string Token { set; }
         [MethodImpl(MethodImplOptions.InternalCall), DispId(7)]
         void IsReceiving();
         [DispId(8), MethodImpl(MethodImplOptions.InternalCall)]
@@ -97,6 +148,49 @@ namespace EltaBex
         void IsPaused();
         [MethodImpl(MethodImplOptions.InternalCall), DispId(11)]
         void Pause([In] int bPause);
+        [DispId(12)]
+        string CountryCode { get; set; }
+        [DispId(13)]
+        int Width { get; }
+        [DispId(14)]
+        int Height { get; }
+        [DispId(15)]
+        int Zoom { get; set; }
+        [DispId(16)]
+        int ISP { get; set; }
+        [DispId(17)]
+        string Server { set; }
+        [DispId(18)]
+        float FrameRate { get; }
+        [DispId(19)]
+        float Bandwidth { get; }
+        [DispId(20)]
+        int Peer2Peer { get; }
+        [DispId(21)]
+        string Cobrand { set; }
+    }
+
+    /// <summary>
+    /// Coclass interface: the type that code names to create the component.
+    /// </summary>
+    [ComImport, Guid("9D39223D-AE8E-11D4-8FD3-00D0B7730277"), CoClass(typeof(WcViewerClass))]
+    public interface WcViewer : IWcViewer, _IWcViewerEvents_Event
+    {
+    }
+
+    /// <summary>
+    /// The component's notices as .NET events; the provider advises one helper per handler.
+    /// </summary>
+    [ComEventInterface(typeof(_IWcViewerEvents), typeof(_IWcViewerEvents_EventProvider)), ComVisible(false)]
+    public interface _IWcViewerEvents_Event
+    {
+        event _IWcViewerEvents_OnConnectionStatusChangedEventHandler OnConnectionStatusChanged;
+        event _IWcViewerEvents_OnFinishedReceivingEventHandler OnFinishedReceiving;
+        event _IWcViewerEvents_OnReceivedImageEventHandler OnReceivedImage;
+        event _IWcViewerEvents_OnResizeEventHandler OnResize;
+        event _IWcViewerEvents_OnRButtonDownEventHandler OnRButtonDown;
+        event _IWcViewerEvents_OnSuperModeChangedEventHandler OnSuperModeChanged;
+        event _IWcViewerEvents_OnHideSuperEventHandler OnHideSuper;
     }
 
     /// <summary>
@@ -601,6 +695,75 @@ namespace EltaBex
         public _IWcViewerEvents_EventProvider(object RCWObject)
         {
             this.m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) RCWObject;
+        }
+
+        event _IWcViewerEvents_OnConnectionStatusChangedEventHandler _IWcViewerEvents_Event.OnConnectionStatusChanged
+        {
+            add { this.add_OnConnectionStatusChanged(value); }
+            remove { this.remove_OnConnectionStatusChanged(value); }
+        }
+
+        event _IWcViewerEvents_OnFinishedReceivingEventHandler _IWcViewerEvents_Event.OnFinishedReceiving
+        {
+            add { this.add_OnFinishedReceiving(value); }
+            remove { this.remove_OnFinishedReceiving(value); }
+        }
+
+        event _IWcViewerEvents_OnReceivedImageEventHandler _IWcViewerEvents_Event.OnReceivedImage
+        {
+            add { this.add_OnReceivedImage(value); }
+            remove { this.remove_OnReceivedImage(value); }
+        }
+
+        event _IWcViewerEvents_OnResizeEventHandler _IWcViewerEvents_Event.OnResize
+        {
+            add { this.add_OnResize(value); }
+            remove { this.remove_OnResize(value); }
+        }
+
+        event _IWcViewerEvents_OnRButtonDownEventHandler _IWcViewerEvents_Event.OnRButtonDown
+        {
+            add { this.add_OnRButtonDown(value); }
+            remove { this.remove_OnRButtonDown(value); }
+        }
+
+        event _IWcViewerEvents_OnSuperModeChangedEventHandler _IWcViewerEvents_Event.OnSuperModeChanged
+        {
+            add { this.add_OnSuperModeChanged(value); }
+            remove { this.remove_OnSuperModeChanged(value); }
+        }
+
+        event _IWcViewerEvents_OnHideSuperEventHandler _IWcViewerEvents_Event.OnHideSuper
+        {
+            add { this.add_OnHideSuper(value); }
+            remove { this.remove_OnHideSuper(value); }
+        }
+
+        /// <summary>
+        /// Unadvises every helper still held and releases the connection point, under the same
+        /// lock as the adds and removes. Nothing is done when no point is held.
+        /// </summary>
+        public void Finalize()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint != null)
+                {
+                    try
+                    {
+                        foreach (_IWcViewerEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                        {
+                            this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                        }
+                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                    }
+                    catch (Exception)
+                    {
+                    }
+                    this.m_ConnectionPoint = null;
+                    this.m_aEventSinkHelpers = null;
+                }
+            }
         }
 
         public void Dispose()
