@@ -81,7 +81,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub myGPSToolKit_OnPositionUpdate(ByVal sender As Object, ByVal e As SciCom.GPSToolKit.PositionUpdateEventArgs)
+    Private Sub myGPSToolKit_OnPositionUpdate(ByVal sender As Object, ByVal e As SciCom.GPSToolKit.PositionUpdateEventArgs) Handles myGPSToolKit.OnPositionUpdate
         Dim lat As Latitude
         Dim lon As Longitude
         Dim alt As Altitude
