@@ -95,6 +95,7 @@ Public Class GPSToolKit
                 If reader Is Nothing Then reader = OpenPort(port)
                 Dim line As String = reader.ReadLine()
                 If line Is Nothing Then Throw New EndOfStreamException()
+                If session IsNot own Then Exit Do
                 Dim f As String() = Fields(line)
                 If f IsNot Nothing Then
                     If Not connected Then
