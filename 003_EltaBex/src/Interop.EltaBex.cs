@@ -13,10 +13,6 @@ namespace EltaBex
     [ClassInterface((short) 0), ComSourceInterfaces("EltaBex._IWcViewerEvents\0\0"), Guid("9D39223E-AE8E-11D4-8FD3-00D0B7730277"), TypeLibType((short) 2), ComImport]
     public class WcViewerClass : IWcViewer, WcViewer, _IWcViewerEvents_Event
     {
-        /// <summary>
-        /// The DispIds 7 to 11 must match both IWcViewer and the component's own dispatch table, or
-        /// calls reach the wrong member.
-        /// </summary>
         [DispId(1)]
         public virtual extern int AppName { get; set; }
         [DispId(2)]
@@ -29,6 +25,10 @@ namespace EltaBex
         public virtual extern string RoomName { get; set; }
         [DispId(6)]
         public virtual extern string Token { set; }
+        /// <summary>
+        /// The DispIds 7 to 11 must match both IWcViewer and the component's own dispatch table, or
+        /// calls reach the wrong member.
+        /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall), DispId(7)]
         public virtual extern void IsReceiving();
         [MethodImpl(MethodImplOptions.InternalCall), DispId(8)]
