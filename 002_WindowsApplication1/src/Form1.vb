@@ -76,7 +76,7 @@ Partial Public Class Form1
             End If
 
         Catch ex As Exception
-
+            txtStatus.Text = ex.Message
         End Try
 
     End Sub

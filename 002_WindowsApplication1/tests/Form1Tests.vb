@@ -98,14 +98,13 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub StartOnAPortActivatesItAndAPortThatCantOpenStaysStopped()
+    Public Sub StartOnAPortActivatesItAndAPortThatCantOpenStaysStoppedAndSaysWhy()
         WithForm(Sub()
                      form.ComboPort.Items.Add("COM1")
-                     Dim status As String = form.txtStatus.Text
                      StartOn("COM1")
                      Assert.Equal(Stopped, form.cmdStart.Text)
                      Assert.True(form.ComboPort.Enabled)
-                     Assert.Equal(status, form.txtStatus.Text)
+                     Assert.Contains("COM1", form.txtStatus.Text)
 
                      StartOn(Port)
                      Assert.Equal("پورت فعال شد .لطفا برای دریافت اطلاعات منتظر باشید", form.txtStatus.Text)
