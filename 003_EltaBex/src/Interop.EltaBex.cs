@@ -743,7 +743,7 @@ namespace EltaBex
         /// Unadvises every helper still held and releases the connection point, under the same
         /// lock as the adds and removes. Nothing is done when no point is held.
         /// </summary>
-        public void Finalize()
+        private void Teardown()
         {
             lock (this)
             {
@@ -766,9 +766,17 @@ namespace EltaBex
             }
         }
 
+        /// <summary>
+        /// A provider that was never disposed tears down when it is collected.
+        /// </summary>
+        ~_IWcViewerEvents_EventProvider()
+        {
+            this.Teardown();
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Teardown();
             GC.SuppressFinalize(this);
         }
     }

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices.ComTypes;
 using EltaBex;
 using Xunit;
@@ -113,5 +114,21 @@ public class EventProviderTests
         Assert.Equal(new[] { 1, 2, 3 }, point.Unadvised.OrderBy(cookie => cookie));
         events.OnRButtonDown += () => { };
         Assert.Equal(2, point.Requested.Count);
+    }
+
+    [Fact]
+    public void AProviderNeverDisposedUnadvisesWhenCollected()
+    {
+        AdviseOnAProviderLeftBehind();
+        GC.Collect();
+        GC.WaitForPendingFinalizers();
+        Assert.Equal(new[] { 1 }, point.Unadvised);
+    }
+
+    [MethodImpl(MethodImplOptions.NoInlining)]
+    private void AdviseOnAProviderLeftBehind()
+    {
+        _IWcViewerEvents_Event left = new _IWcViewerEvents_EventProvider(point);
+        left.OnRButtonDown += () => { };
     }
 }
