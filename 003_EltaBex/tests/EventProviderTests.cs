@@ -1,8 +1,8 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices.ComTypes;
+using System.Threading;
 using EltaBex;
 using Xunit;
 
@@ -119,16 +119,19 @@ public class EventProviderTests
     [Fact]
     public void AProviderNeverDisposedUnadvisesWhenCollected()
     {
-        AdviseOnAProviderLeftBehind();
-        GC.Collect();
-        GC.WaitForPendingFinalizers();
+        // Made on a thread of its own, so that no stale slot of this stack keeps it alive under Mono's scan.
+        var thread = new Thread(() =>
+        {
+            _IWcViewerEvents_Event left = new _IWcViewerEvents_EventProvider(point);
+            left.OnRButtonDown += () => { };
+        });
+        thread.Start();
+        thread.Join();
+        for (var attempt = 0; attempt < 10 && point.Unadvised.Count == 0; attempt++)
+        {
+            GC.Collect();
+            GC.WaitForPendingFinalizers();
+        }
         Assert.Equal(new[] { 1 }, point.Unadvised);
-    }
-
-    [MethodImpl(MethodImplOptions.NoInlining)]
-    private void AdviseOnAProviderLeftBehind()
-    {
-        _IWcViewerEvents_Event left = new _IWcViewerEvents_EventProvider(point);
-        left.OnRButtonDown += () => { };
     }
 }
