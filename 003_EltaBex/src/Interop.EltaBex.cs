@@ -10,7 +10,7 @@ namespace EltaBex
     /// interface as a NUL-separated list ending in a double NUL. The viewer's notices are exposed
     /// to .NET through _IWcViewerEvents_Event rather than directly through this class.
     /// </summary>
-    [ClassInterface((short) 0), ComSourceInterfaces("EltaBex._IWcViewerEvents\0\0"), Guid("9D39223E-AE8E-11D4-8FD3-00D0B7730277"), TypeLibType((short) 2), ComImport]
+    [ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("EltaBex._IWcViewerEvents\0\0"), Guid("9D39223E-AE8E-11D4-8FD3-00D0B7730277"), TypeLibType(TypeLibTypeFlags.FCanCreate), ComImport]
     public class WcViewerClass : IWcViewer, WcViewer, _IWcViewerEvents_Event
     {
         [DispId(1)]
@@ -100,7 +100,7 @@ namespace EltaBex
     /// Dispatch-only event interface that the component calls back by DispId. DispIds 1 to 7 here
     /// must match what the component fires, or notices reach the wrong handler or none.
     /// </summary>
-    [Guid("9D39223F-AE8E-11D4-8FD3-00D0B7730277"), TypeLibType((short) 0x1000), ComImport, InterfaceType((short) 2)]
+    [Guid("9D39223F-AE8E-11D4-8FD3-00D0B7730277"), TypeLibType(TypeLibTypeFlags.FDispatchable), ComImport, InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface _IWcViewerEvents
     {
         [MethodImpl(MethodImplOptions.InternalCall), DispId(1)]
@@ -123,7 +123,7 @@ namespace EltaBex
     /// Dual interface declared with the same DispIds 7 to 11 as WcViewerClass. Keep the two in step
     /// when either one changes.
     /// </summary>
-    [Guid("9D39223D-AE8E-11D4-8FD3-00D0B7730277"), ComImport, TypeLibType((short) 0x1040)]
+    [Guid("9D39223D-AE8E-11D4-8FD3-00D0B7730277"), ComImport, TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FDual)]
     public interface IWcViewer
     {
         [DispId(1)]
