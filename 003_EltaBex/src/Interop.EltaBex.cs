@@ -284,7 +284,7 @@ namespace EltaBex
         }
     }
 
-    internal sealed partial class _IWcViewerEvents_EventProvider : _IWcViewerEvents_Event, IDisposable
+    internal sealed class _IWcViewerEvents_EventProvider : _IWcViewerEvents_Event, IDisposable
     {
         /// <summary>
         /// Set from the RCW in the constructor. It is only queried for a connection point when no
@@ -305,9 +305,9 @@ namespace EltaBex
         private void Init()
         {
             System.Runtime.InteropServices.ComTypes.IConnectionPoint point;
-            Guid guid = new Guid(new byte[] { 0x3f, 0x22, 0x39, 0x9d, 0x8e, 0xae, 0xd4, 0x11, 0x8f, 0xd3, 0, 0xd0, 0xb7, 0x73, 2, 0x77 });
+            Guid guid = typeof(_IWcViewerEvents).GUID;
             this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out point);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) point;
+            this.m_ConnectionPoint = point;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 
