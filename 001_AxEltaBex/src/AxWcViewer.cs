@@ -24,13 +24,13 @@ namespace AxEltaBex
         private EltaBex.IWcViewer ocx;
         private AxWcViewerEventMulticaster eventMulticaster;
         private AxHost.ConnectionPointCookie cookie;
-        private _IWcViewerEvents_OnConnectionStatusChangedEventHandler _IWcViewerEvents_OnConnectionStatusChangedEvent = null;
-        private _IWcViewerEvents_OnFinishedReceivingEventHandler _IWcViewerEvents_OnFinishedReceivingEvent = null;
-        private _IWcViewerEvents_OnReceivedImageEventHandler _IWcViewerEvents_OnReceivedImageEvent = null;
-        private _IWcViewerEvents_OnResizeEventHandler _IWcViewerEvents_OnResizeEvent = null;
-        private EventHandler _IWcViewerEvents_OnRButtonDownEvent = null;
-        private _IWcViewerEvents_OnSuperModeChangedEventHandler _IWcViewerEvents_OnSuperModeChangedEvent = null;
-        private _IWcViewerEvents_OnHideSuperEventHandler _IWcViewerEvents_OnHideSuperEvent = null;
+        private _IWcViewerEvents_OnConnectionStatusChangedEventHandler onConnectionStatusChanged;
+        private _IWcViewerEvents_OnFinishedReceivingEventHandler onFinishedReceiving;
+        private _IWcViewerEvents_OnReceivedImageEventHandler onReceivedImage;
+        private _IWcViewerEvents_OnResizeEventHandler onResize;
+        private EventHandler onRButtonDown;
+        private _IWcViewerEvents_OnSuperModeChangedEventHandler onSuperModeChanged;
+        private _IWcViewerEvents_OnHideSuperEventHandler onHideSuper;
 
         /// <summary>
         /// Only the CLSID is supplied; AxHost later calls AttachInterfaces and CreateSink, which
@@ -349,57 +349,57 @@ namespace AxEltaBex
             // Synchronized locks on this control instance, so concurrent adds and removes of a
             // handler cannot lose each other's delegates.
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { _IWcViewerEvents_OnConnectionStatusChangedEvent += value; }
+            add { onConnectionStatusChanged += value; }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { _IWcViewerEvents_OnConnectionStatusChangedEvent -= value; }
+            remove { onConnectionStatusChanged -= value; }
         }
 
         public event _IWcViewerEvents_OnFinishedReceivingEventHandler OnFinishedReceiving
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { _IWcViewerEvents_OnFinishedReceivingEvent += value; }
+            add { onFinishedReceiving += value; }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { _IWcViewerEvents_OnFinishedReceivingEvent -= value; }
+            remove { onFinishedReceiving -= value; }
         }
 
         public event _IWcViewerEvents_OnReceivedImageEventHandler OnReceivedImage
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { _IWcViewerEvents_OnReceivedImageEvent += value; }
+            add { onReceivedImage += value; }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { _IWcViewerEvents_OnReceivedImageEvent -= value; }
+            remove { onReceivedImage -= value; }
         }
 
         public event _IWcViewerEvents_OnResizeEventHandler OnResize
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { _IWcViewerEvents_OnResizeEvent += value; }
+            add { onResize += value; }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { _IWcViewerEvents_OnResizeEvent -= value; }
+            remove { onResize -= value; }
         }
 
         public event EventHandler OnRButtonDown
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { _IWcViewerEvents_OnRButtonDownEvent += value; }
+            add { onRButtonDown += value; }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { _IWcViewerEvents_OnRButtonDownEvent -= value; }
+            remove { onRButtonDown -= value; }
         }
 
         public event _IWcViewerEvents_OnSuperModeChangedEventHandler OnSuperModeChanged
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { _IWcViewerEvents_OnSuperModeChangedEvent += value; }
+            add { onSuperModeChanged += value; }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { _IWcViewerEvents_OnSuperModeChangedEvent -= value; }
+            remove { onSuperModeChanged -= value; }
         }
 
         public event _IWcViewerEvents_OnHideSuperEventHandler OnHideSuper
         {
             [MethodImpl(MethodImplOptions.Synchronized)]
-            add { _IWcViewerEvents_OnHideSuperEvent += value; }
+            add { onHideSuper += value; }
             [MethodImpl(MethodImplOptions.Synchronized)]
-            remove { _IWcViewerEvents_OnHideSuperEvent -= value; }
+            remove { onHideSuper -= value; }
         }
         
         public virtual void IsReceiving()
@@ -504,57 +504,57 @@ namespace AxEltaBex
         {
             // Nothing is raised when no handler is attached; a callback arriving before anyone
             // subscribes is dropped.
-            if (_IWcViewerEvents_OnConnectionStatusChangedEvent != null)
+            if (onConnectionStatusChanged != null)
             {
-                _IWcViewerEvents_OnConnectionStatusChangedEvent(sender, e);
+                onConnectionStatusChanged(sender, e);
             }
         }
 
         internal void RaiseOnOnFinishedReceiving(object sender, _IWcViewerEvents_OnFinishedReceivingEvent e)
         {
-            if (_IWcViewerEvents_OnFinishedReceivingEvent != null)
+            if (onFinishedReceiving != null)
             {
-                _IWcViewerEvents_OnFinishedReceivingEvent(sender, e);
+                onFinishedReceiving(sender, e);
             }
         }
 
         internal void RaiseOnOnReceivedImage(object sender, _IWcViewerEvents_OnReceivedImageEvent e)
         {
-            if (_IWcViewerEvents_OnReceivedImageEvent != null)
+            if (onReceivedImage != null)
             {
-                _IWcViewerEvents_OnReceivedImageEvent(sender, e);
+                onReceivedImage(sender, e);
             }
         }
 
         internal void RaiseOnOnResize(object sender, _IWcViewerEvents_OnResizeEvent e)
         {
-            if (_IWcViewerEvents_OnResizeEvent != null)
+            if (onResize != null)
             {
-                _IWcViewerEvents_OnResizeEvent(sender, e);
+                onResize(sender, e);
             }
         }
 
         internal void RaiseOnOnRButtonDown(object sender, EventArgs e)
         {
-            if (_IWcViewerEvents_OnRButtonDownEvent != null)
+            if (onRButtonDown != null)
             {
-                _IWcViewerEvents_OnRButtonDownEvent(sender, e);
+                onRButtonDown(sender, e);
             }
         }
 
         internal void RaiseOnOnSuperModeChanged(object sender, _IWcViewerEvents_OnSuperModeChangedEvent e)
         {
-            if (_IWcViewerEvents_OnSuperModeChangedEvent != null)
+            if (onSuperModeChanged != null)
             {
-                _IWcViewerEvents_OnSuperModeChangedEvent(sender, e);
+                onSuperModeChanged(sender, e);
             }
         }
 
         internal void RaiseOnOnHideSuper(object sender, _IWcViewerEvents_OnHideSuperEvent e)
         {
-            if (_IWcViewerEvents_OnHideSuperEvent != null)
+            if (onHideSuper != null)
             {
-                _IWcViewerEvents_OnHideSuperEvent(sender, e);
+                onHideSuper(sender, e);
             }
         }
     }
