@@ -242,7 +242,7 @@ namespace AxEltaBex
             }
         }
 
-        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(0x10)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(16)]
         public virtual int ISP
         {
             get
@@ -266,7 +266,7 @@ namespace AxEltaBex
         /// <summary>
         /// Server is write-only and hidden from the property grid, like Token.
         /// </summary>
-        [Browsable(false), DispId(0x11), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [Browsable(false), DispId(17), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public virtual string Server
         {
             set
@@ -283,7 +283,7 @@ namespace AxEltaBex
         /// FrameRate is read-only and is fetched from the control on every access rather than
         /// cached.
         /// </summary>
-        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(0x12)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(18)]
         public virtual float FrameRate
         {
             get
@@ -299,7 +299,7 @@ namespace AxEltaBex
         /// <summary>
         /// Bandwidth is read-only and, like FrameRate, is read live on each access.
         /// </summary>
-        [DispId(0x13), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        [DispId(19), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public virtual float Bandwidth
         {
             get
@@ -331,7 +331,7 @@ namespace AxEltaBex
         /// <summary>
         /// Cobrand is write-only and hidden from the property grid, like Token.
         /// </summary>
-        [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(0x15)]
+        [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), DispId(21)]
         public virtual string Cobrand
         {
             set
