@@ -664,48 +664,41 @@ namespace AxEltaBex
         /// </summary>
         public virtual void OnConnectionStatusChanged(int iStatusCode)
         {
-            _IWcViewerEvents_OnConnectionStatusChangedEvent e = new _IWcViewerEvents_OnConnectionStatusChangedEvent(iStatusCode);
             // parent is passed as sender, so handlers receive the AxWcViewer rather than the raw
             // COM object.
-            parent.RaiseOnOnConnectionStatusChanged(parent, e);
+            parent.RaiseOnOnConnectionStatusChanged(parent, new _IWcViewerEvents_OnConnectionStatusChangedEvent(iStatusCode));
         }
 
         public virtual void OnFinishedReceiving(int iErrCode)
         {
-            _IWcViewerEvents_OnFinishedReceivingEvent e = new _IWcViewerEvents_OnFinishedReceivingEvent(iErrCode);
-            parent.RaiseOnOnFinishedReceiving(parent, e);
+            parent.RaiseOnOnFinishedReceiving(parent, new _IWcViewerEvents_OnFinishedReceivingEvent(iErrCode));
         }
 
         public virtual void OnReceivedImage(int iImageLen, int tTimeStamp)
         {
-            _IWcViewerEvents_OnReceivedImageEvent e = new _IWcViewerEvents_OnReceivedImageEvent(iImageLen, tTimeStamp);
-            parent.RaiseOnOnReceivedImage(parent, e);
+            parent.RaiseOnOnReceivedImage(parent, new _IWcViewerEvents_OnReceivedImageEvent(iImageLen, tTimeStamp));
         }
 
         public virtual void OnResize(int iNewWidth, int iNewHeight)
         {
-            _IWcViewerEvents_OnResizeEvent e = new _IWcViewerEvents_OnResizeEvent(iNewWidth, iNewHeight);
-            parent.RaiseOnOnResize(parent, e);
+            parent.RaiseOnOnResize(parent, new _IWcViewerEvents_OnResizeEvent(iNewWidth, iNewHeight));
         }
 
         public virtual void OnRButtonDown()
         {
             // The COM callback carries no data, which is why this event uses plain EventArgs and a
             // standard EventHandler.
-            EventArgs e = new EventArgs();
-            parent.RaiseOnOnRButtonDown(parent, e);
+            parent.RaiseOnOnRButtonDown(parent, new EventArgs());
         }
 
         public virtual void OnSuperModeChanged(int bSuper)
         {
-            _IWcViewerEvents_OnSuperModeChangedEvent e = new _IWcViewerEvents_OnSuperModeChangedEvent(bSuper);
-            parent.RaiseOnOnSuperModeChanged(parent, e);
+            parent.RaiseOnOnSuperModeChanged(parent, new _IWcViewerEvents_OnSuperModeChangedEvent(bSuper));
         }
 
         public virtual void OnHideSuper(int bHideSuper)
         {
-            _IWcViewerEvents_OnHideSuperEvent e = new _IWcViewerEvents_OnHideSuperEvent(bHideSuper);
-            parent.RaiseOnOnHideSuper(parent, e);
+            parent.RaiseOnOnHideSuper(parent, new _IWcViewerEvents_OnHideSuperEvent(bHideSuper));
         }
     }
     /// <summary>
