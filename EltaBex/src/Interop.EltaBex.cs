@@ -321,7 +321,6 @@ namespace EltaBex
             // run Init twice or advise against a torn-down point.
             lock (this)
             {
-                int num;
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
@@ -329,8 +328,7 @@ namespace EltaBex
                 _IWcViewerEvents_SinkHelper helper = new _IWcViewerEvents_SinkHelper();
                 // Advise runs before the helper is stored. If it throws, the list never holds a
                 // helper without a valid cookie.
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                this.m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_OnConnectionStatusChangedDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -386,14 +384,12 @@ namespace EltaBex
         {
             lock (this)
             {
-                int num;
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
                 _IWcViewerEvents_SinkHelper helper = new _IWcViewerEvents_SinkHelper();
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                this.m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_OnFinishedReceivingDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -440,14 +436,12 @@ namespace EltaBex
         {
             lock (this)
             {
-                int num;
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
                 _IWcViewerEvents_SinkHelper helper = new _IWcViewerEvents_SinkHelper();
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                this.m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_OnReceivedImageDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -491,14 +485,12 @@ namespace EltaBex
         {
             lock (this)
             {
-                int num;
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
                 _IWcViewerEvents_SinkHelper helper = new _IWcViewerEvents_SinkHelper();
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                this.m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_OnResizeDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -542,14 +534,12 @@ namespace EltaBex
         {
             lock (this)
             {
-                int num;
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
                 _IWcViewerEvents_SinkHelper helper = new _IWcViewerEvents_SinkHelper();
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                this.m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_OnRButtonDownDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -593,14 +583,12 @@ namespace EltaBex
         {
             lock (this)
             {
-                int num;
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
                 _IWcViewerEvents_SinkHelper helper = new _IWcViewerEvents_SinkHelper();
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                this.m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_OnSuperModeChangedDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
@@ -644,14 +632,12 @@ namespace EltaBex
         {
             lock (this)
             {
-                int num;
                 if (this.m_ConnectionPoint == null)
                 {
                     this.Init();
                 }
                 _IWcViewerEvents_SinkHelper helper = new _IWcViewerEvents_SinkHelper();
-                this.m_ConnectionPoint.Advise(helper, out num);
-                helper.m_dwCookie = num;
+                this.m_ConnectionPoint.Advise(helper, out helper.m_dwCookie);
                 helper.m_OnHideSuperDelegate = handler;
                 this.m_aEventSinkHelpers.Add(helper);
             }
